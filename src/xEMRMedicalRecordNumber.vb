@@ -89,14 +89,11 @@ Public Class xEMRMedicalRecordNumber
 	Private Sub GenerateXML()
 		InitElement()
 		Dim objNodeList As System.Xml.XmlNodeList = mvarXMLElement.SelectNodes("./*")
-		Dim objNode, objChildNode As System.Xml.XmlNode
-		Dim objAttribute As System.Xml.XmlAttribute
+		Dim objNode As System.Xml.XmlNode
 		For Each objNode In objNodeList
 			mvarXMLElement.RemoveChild(objNode)
 		Next
 		objNodeList = Nothing
-		objChildNode = Nothing
-		objAttribute = Nothing
 	End Sub
 
 	Private Sub LoadNodes()
